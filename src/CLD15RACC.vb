@@ -319,7 +319,7 @@ Public Class CLD15RACC
             rstDaBack = OpenRecordset(strSQL)
             If Not rstDaBack Is Nothing AndAlso rstDaBack.Rows.Count = 1 Then
 
-                dLitri = NTSCDec(rstDaBack.Rows(0).Item("ar_conver"))
+                dLitri = NTSCDec(rstDaBack.Rows(0).Item("ar_hhconver"))
                 i = NTSCDec(rstDaBack.Rows(0).Item("ar_hhgradalc"))
 
                 ' Calcolo aliquota

@@ -344,7 +344,7 @@ Public Class CLE15RACC
 
     End Sub
 
-    Public Overridable Function RecordSalva(ByVal nRow As Integer, ByVal bDelete As Boolean, ByRef dtrDeleted As DataRow) As Boolean
+    Public Overridable Function RecordSalva(ByVal nRow As Integer, ByVal bDelete As Boolean, Optional ByRef dtrDeleted As DataRow = Nothing) As Boolean
 
         Dim dtrOld As DataRow = Nothing
         Dim dtt As DataTable = Nothing
@@ -447,7 +447,7 @@ Public Class CLE15RACC
 
     End Function
 
-    Public Overridable Function RecordSalvaGAR(ByVal nRow As Integer, ByVal bDelete As Boolean, ByRef dtrDeleted As DataRow) As Boolean
+    Public Overridable Function RecordSalvaGAR(ByVal nRow As Integer, ByVal bDelete As Boolean, Optional ByRef dtrDeleted As DataRow = Nothing) As Boolean
 
         Dim dtrOld As DataRow = Nothing
         Dim dtt As DataTable = Nothing

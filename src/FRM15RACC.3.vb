@@ -51,6 +51,18 @@ Partial Public Class FRM15RACC
         Return True
     End Function
 
+    Public Overridable Sub GestisciEventiEntity(ByVal sender As Object, ByVal e As NTSEventArgs)
+        '-------------------------------------------------
+        'Eventi dell'entity: un tipo vuoto porta un messaggio per l'utente;
+        'GRIAGG (tabella§colonna) non chiede altro, la griglia legata mostra già il valore
+        '-------------------------------------------------
+        Try
+            If e.TipoEvento = "" Then oApp.MsgBoxInfo(e.Message)
+        Catch ex As Exception
+            CLN__STD.GestErr(ex, Me, "")
+        End Try
+    End Sub
+
     ''' <summary>
     ''' InitControls sets up the toolbar images, the combo lists and the column rules for both
     ''' grids. Any error is passed to GestErr, and the remaining setup steps are skipped.
