@@ -1,0 +1,65 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' A fresh company database made from the schema (and the rows of Dati.sql), with the host's app
+''' and menu objects; the form is opened through the menu as the start opens it, not shown.
+''' Standard error and output are captured for the messages and the screen report.
+''' </summary>
+Public Class Ambiente
+    Implements IDisposable
+    Public ReadOnly Cartella As String = Path.Combine(Path.GetTempPath(), "racc" & Guid.NewGuid.ToString("N"))
+    Public ReadOnly App As CLE__APP
+    Public ReadOnly Menu As CLE__MENU
+    Public ReadOnly Db As New CLD__BASE
+    Public ReadOnly Errori As New StringWriter
+    Public ReadOnly Uscita As New StringWriter
+    Private ReadOnly oErr As TextWriter = Console.Error
+    Private ReadOnly oOut As TextWriter = Console.Out
+    Private mForm As FRM15RACC
+
+    Public Sub New(Optional ByVal bDati As Boolean = True)
+        Directory.CreateDirectory(Cartella)
+        App = New CLE__APP(Path.Combine(Cartella, "ditta.db"), "0001")
+        Db.Init(App)
+        If bDati Then Db.Execute(File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Dati.sql")))
+        Menu = New CLE__MENU(App)
+        Console.SetError(Errori)
+        Console.SetOut(Uscita)
+    End Sub
+
+    ''' <summary>The form opened and loaded as the host does.</summary>
+    Public ReadOnly Property Form As FRM15RACC
+        Get
+            If mForm Is Nothing Then
+                mForm = CType(Menu.ApriProgramma("FRM15RACC"), FRM15RACC)
+                mForm.FRM15RACC_Load(mForm, EventArgs.Empty)
+            End If
+            Return mForm
+        End Get
+    End Property
+
+    Public ReadOnly Property Cle As CLE15RACC
+        Get
+            Return Form.oCle
+        End Get
+    End Property
+
+    ''' <summary>Fills the register fields for November 2026 and runs Elabora.</summary>
+    Public Sub Elabora()
+        Form.EDProtocollo.Text = "P123"
+        Form.EDCodiceUfficio.Text = "IT0001"
+        Form.edDataInizio.Text = New Date(2026, 11, 1).ToShortDateString
+        Form.edDataFine.Text = New Date(2026, 11, 30).ToShortDateString
+        Form.tlbElabora_ItemClick(Form.tlbElabora, Nothing)
+    End Sub
+
+    Public Function Valore(ByVal sql As String) As Object
+        Return Db.OpenRecordset(sql).Rows(0)(0)
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Console.SetError(oErr)
+        Console.SetOut(oOut)
+        If mForm IsNot Nothing Then mForm.Dispose()
+    End Sub
+End Class
