@@ -549,7 +549,7 @@ Namespace DevExpress.XtraGrid.Views.Grid
         ''' <summary>Builds the grid's columns from this view's, in their visible order.</summary>
         Friend Sub CreaColonne()
             mGrid.Columns.Clear()
-            mGrid.AllowUserToAddRows = Enabled AndAlso OptionsView.NewItemRowPosition <> NewItemRowPosition.None
+            mGrid.AllowUserToAddRows = False
             mGrid.RowHeadersVisible = OptionsView.ShowIndicator
             For Each c As Columns.GridColumn In Columns.OrderBy(Function(x) If(x.VisibleIndex < 0, Integer.MaxValue, x.VisibleIndex))
                 mGrid.Columns.Add(c.CreaColonna())

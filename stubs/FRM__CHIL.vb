@@ -27,9 +27,13 @@ Namespace SytaVan
             Return Nothing
         End Function
 
-        ''' <summary>Commits the edit in progress in the active control.</summary>
+        ''' <summary>Commits the edit in progress in the active grid.</summary>
         Public Sub ValidaLastControl()
-            Validate()
+            Dim c As Control = ActiveControl
+            While c IsNot Nothing AndAlso Not TypeOf c Is DataGridView
+                c = c.Parent
+            End While
+            If c IsNot Nothing Then CType(c, DataGridView).EndEdit()
         End Sub
 
         ''' <summary>The report's own selection formula joined with the program's.</summary>
@@ -42,12 +46,17 @@ Namespace SytaVan
         Public Sub NTSCallStandardZoom()
         End Sub
 
-        Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
-            If keyData = Keys.F1 Then
-                oApp.MsgBoxInfo("Guida di " & Name & " - " & Text)
-                Return True
+        Public Sub New()
+            KeyPreview = True
+        End Sub
+
+        ''' <summary>F1 shows the host's help for the form.</summary>
+        Protected Overrides Sub OnKeyDown(ByVal e As KeyEventArgs)
+            If e.KeyData = Keys.F1 Then
+                e.Handled = True
+                CLE__MENU.MostraTesto("Guida", "Guida di " & Name & " - " & Text)
             End If
-            Return MyBase.ProcessCmdKey(msg, keyData)
-        End Function
+            MyBase.OnKeyDown(e)
+        End Sub
     End Class
 End Namespace

@@ -166,8 +166,8 @@ Namespace SytaVan
                 mGrid = value
                 AddHandler mGrid.RowValidating, AddressOf Grid_RowValidating
                 AddHandler mGrid.CurrentCellChanged, AddressOf Grid_CurrentCellChanged
-                AddHandler mGrid.Enter, Sub() bFocused = True
-                AddHandler mGrid.Leave, Sub() bFocused = False
+                AddHandler mGrid.Enter, Sub() Attiva(True)
+                AddHandler mGrid.Leave, Sub() Attiva(False)
             End Set
         End Property
 
@@ -182,6 +182,12 @@ Namespace SytaVan
                 Return bFocused
             End Get
         End Property
+
+        ''' <summary>The new row at the bottom is offered only while the user is in the grid.</summary>
+        Private Sub Attiva(ByVal bAttiva As Boolean)
+            bFocused = bAttiva
+            mGrid.AllowUserToAddRows = bAttiva AndAlso Enabled AndAlso OptionsView.NewItemRowPosition <> DevExpress.XtraGrid.Views.Grid.NewItemRowPosition.None
+        End Sub
 
         Private ReadOnly Property Origine As BindingSource
             Get

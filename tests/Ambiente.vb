@@ -53,6 +53,37 @@ Public Class Ambiente
         Form.tlbElabora_ItemClick(Form.tlbElabora, Nothing)
     End Sub
 
+    Public ReadOnly Property Movimenti As DataTable
+        Get
+            Return Form.dsTabe.Tables("MOVIMENTI")
+        End Get
+    End Property
+
+    Public ReadOnly Property Garanzie As DataTable
+        Get
+            Return Form.dsTabe.Tables("GARANZIE")
+        End Get
+    End Property
+
+    ''' <summary>The binding source behind a grid, as the user moves in it.</summary>
+    Public Function Origine(ByVal grid As NTSGrid) As BindingSource
+        Return CType(grid.DataSource, BindingSource)
+    End Function
+
+    ''' <summary>The user leaves the grid's edited row at that position: the form's handler runs.</summary>
+    Public Function LasciaRiga(ByVal grid As NTSGrid, ByVal nPos As Integer) As Boolean
+        Origine(grid).Position = nPos
+        Dim e As New DevExpress.XtraGrid.Views.Base.RowAllowEventArgs(nPos, True)
+        Dim nome As String = If(grid Is Form.GVMovimenti, "GRVMovimenti", "GRVGaranzie") & "_NTSBeforeRowUpdate"
+        GetType(FRM15RACC).GetMethod(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form, New Object() {grid.MainView, e})
+        Return e.Allow
+    End Function
+
+    ''' <summary>The user puts the focus on the grid.</summary>
+    Public Sub Entra(ByVal grid As NTSGrid)
+        GetType(Control).GetMethod("OnEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, New Object() {EventArgs.Empty})
+    End Sub
+
     Public Function Valore(ByVal sql As String) As Object
         Return Db.OpenRecordset(sql).Rows(0)(0)
     End Function

@@ -15,10 +15,10 @@ INSERT INTO TABHHAL (codditt, tb_codstat, tb_desstat, tb_iniz, tb_fine, tb_alvt,
 INSERT INTO TESTHHDAA VALUES ('0001', 'B', 2026, 'A', 7, 'ARC0000000000000000007', 'D7', '2026-11-12 00:00:00');
 INSERT INTO MOVHHDAA (codditt, mm_hhtipork, mm_hhanno, mm_hhserie, mm_hhnumdoc, mm_riga, mm_dataspedizione, mm_tiporecord, mm_tiporichiesta,
   mm_datadocumento, mm_conto, mm_descr1, mm_tipomovimentazione, mm_causalemovimentazione, mm_codart, mm_quant, mm_tipodocumento, mm_accisaerariale, mm_progressivorecord)
-  VALUES ('0001', 'B', 2026, 'A', 7, 1, '2026-11-10 00:00:00', 'C', 'I', '2026-11-10 00:00:00', 100, 'Enoteca Rossi', 'S', 16, 'VINO75', 120, 'EAD', 200, 0),
-         ('0001', 'B', 2026, 'A', 7, 2, '2026-11-10 00:00:00', 'C', 'I', '2026-11-10 00:00:00', 100, 'Enoteca Rossi', 'S', 16, 'SFUSO', 50, 'EAD', 30, 0),
+  VALUES ('0001', 'B', 2026, 'A', 7, 1, '2026-11-10 00:00:00', 'C', 'I', '2026-11-10 00:00:00', 100, 'Enoteca Rossi', 'S', 16, 'VINO75', 120, 'EAD', 200, 1),
+         ('0001', 'B', 2026, 'A', 7, 2, '2026-11-10 00:00:00', 'C', 'I', '2026-11-10 00:00:00', 100, 'Enoteca Rossi', 'S', 16, 'SFUSO', 50, 'EAD', 30, 2),
          ('0001', 'B', 2026, 'A', 7, 3, '2026-11-10 00:00:00', 'C', 'I', '2026-11-10 00:00:00', 100, 'Enoteca Rossi', 'G', 0, 'SFUSO', 5, 'DDT', 0, 0),
-         ('0001', 'B', 2026, 'A', 8, 1, '2026-11-20 00:00:00', 'C', 'I', '2026-11-20 00:00:00', 100, 'Enoteca Rossi', 'S', 16, 'SFUSO', 10, 'ROR', 50, 0);
+         ('0001', 'B', 2026, 'A', 8, 1, '2026-11-20 00:00:00', 'C', 'I', '2026-11-20 00:00:00', 100, 'Enoteca Rossi', 'S', 16, 'SFUSO', 10, 'EAD', 50, 1);
 INSERT INTO TESTHHDAA VALUES ('0001', 'B', 2026, 'A', 8, 'ARC0000000000000000008', 'D8', '2026-11-21 00:00:00');
 INSERT INTO TESTMAG VALUES ('0001', 'L', 2026, 'A', 3, '2026-11-05 00:00:00', 100, 0, '', 'N', 0, '', NULL, '2026-11-04 00:00:00');
 INSERT INTO TESTHHDAA VALUES ('0001', 'L', 2026, 'A', 3, 'ARC0000000000000000003', 'D3', '2026-11-06 00:00:00');
