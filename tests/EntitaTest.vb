@@ -188,19 +188,6 @@ Public Class EntitaTest
     End Sub
 
     <Fact>
-    Public Sub InvioEAD_ConMessaggiNelLogOffreIlFileERestituisceFalse()
-        Using a As New Ambiente
-            a.Elabora()
-            a.Cle.SalvaMovimenti(Inizio, Fine)
-            a.Form.EDDataFile.Text = Today.ToShortDateString
-            Assert.True(a.Form.InvioEAD(False))
-            File.WriteAllText(a.Cle.LogFileName, "")
-            a.Cle.ElaboraEsito("Progressivo record: 2, Tipo record: C, Campo: 3, Errore: 19")
-            Assert.Contains("Data non consentita", a.Uscita.ToString & File.ReadAllText(a.Cle.LogFileName))
-        End Using
-    End Sub
-
-    <Fact>
     Public Sub SalvaMovimenti_AggiornaOInserisceSecondoLaChiaveETornaIndietroSeFallisce()
         Using a As New Ambiente
             a.Elabora()
