@@ -241,20 +241,11 @@ Namespace DevExpress.XtraBars
         Public Property ItemShortcut As BarShortcut
         Public Property PaintStyle As BarItemPaintStyle
         Friend ReadOnly Links As New List(Of ToolStripItem)
-        Private mCaption As String = ""
         Private mVisible As Boolean = True
         Private mEnabled As Boolean = True
         Private mGlyph As Image
 
-        Public Property Caption As String
-            Get
-                Return mCaption
-            End Get
-            Set(ByVal value As String)
-                mCaption = value
-                For Each l As ToolStripItem In Links : l.Text = value : Next
-            End Set
-        End Property
+        Public Property Caption As String = ""
         Public Property Visible As Boolean
             Get
                 Return mVisible
@@ -286,8 +277,8 @@ Namespace DevExpress.XtraBars
 
         Friend Overridable Function CreaLink(ByVal inMenu As Boolean) As ToolStripItem
             Dim l As ToolStripItem
-            If inMenu Then l = New ToolStripMenuItem(mCaption) Else l = New ToolStripButton(mCaption)
-            If ItemShortcut IsNot Nothing Then l.ToolTipText = mCaption & " (" & ItemShortcut.Key.ToString & ")"
+            If inMenu Then l = New ToolStripMenuItem(Caption) Else l = New ToolStripButton(Caption)
+            If ItemShortcut IsNot Nothing Then l.ToolTipText = Caption & " (" & ItemShortcut.Key.ToString & ")"
             AddHandler l.Click, Sub() Clicca()
             Return Collega(l)
         End Function

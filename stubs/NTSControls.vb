@@ -215,20 +215,13 @@ Namespace SytaVan
             Return drv.Row
         End Function
 
-        Public Property LeftCoord As Integer
-            Get
-                Return mGrid.HorizontalScrollingOffset
-            End Get
+        Public WriteOnly Property LeftCoord As Integer
             Set(ByVal value As Integer)
                 If mGrid.IsHandleCreated Then mGrid.HorizontalScrollingOffset = value
             End Set
         End Property
 
-        Public Property FocusedColumn As GridColumn
-            Get
-                If mGrid.CurrentCell Is Nothing Then Return Nothing
-                Return Columns.Item(mGrid.Columns(mGrid.CurrentCell.ColumnIndex).Name)
-            End Get
+        Public WriteOnly Property FocusedColumn As GridColumn
             Set(ByVal value As GridColumn)
                 If mGrid.CurrentRow Is Nothing OrElse value.Colonna Is Nothing OrElse Not value.Colonna.Visible Then Exit Property
                 mGrid.CurrentCell = mGrid.CurrentRow.Cells(value.Colonna.Index)
