@@ -217,10 +217,6 @@ Namespace DevExpress.XtraBars
 
     Public Class ItemClickEventArgs
         Inherits EventArgs
-        Public ReadOnly Property Item As BarItem
-        Public Sub New(ByVal item As BarItem)
-            Me.Item = item
-        End Sub
     End Class
 
     Public Class LinkPersistInfo
@@ -265,10 +261,7 @@ Namespace DevExpress.XtraBars
             End Set
         End Property
         ''' <summary>Loads the image when the file exists; a missing image is no error.</summary>
-        Public Property GlyphPath As String
-            Get
-                Return ""
-            End Get
+        Public WriteOnly Property GlyphPath As String
             Set(ByVal value As String)
                 If File.Exists(value) Then mGlyph = Image.FromFile(value)
                 For Each l As ToolStripItem In Links : l.Image = mGlyph : Next
@@ -290,7 +283,7 @@ Namespace DevExpress.XtraBars
             Return l
         End Function
         Friend Overridable Sub Clicca()
-            RaiseEvent ItemClick(Me, New ItemClickEventArgs(Me))
+            RaiseEvent ItemClick(Me, New ItemClickEventArgs)
         End Sub
     End Class
 
@@ -491,22 +484,14 @@ Namespace DevExpress.XtraGrid.Views.Base
 
     Public Class RowAllowEventArgs
         Inherits EventArgs
-        Public ReadOnly Property RowHandle As Integer
         Public Property Allow As Boolean
         Public Sub New(ByVal rowHandle As Integer, ByVal allow As Boolean)
-            Me.RowHandle = rowHandle
             Me.Allow = allow
         End Sub
     End Class
 
     Public Class FocusedRowChangedEventArgs
         Inherits EventArgs
-        Public ReadOnly Property PrevFocusedRowHandle As Integer
-        Public ReadOnly Property FocusedRowHandle As Integer
-        Public Sub New(ByVal prevFocusedRowHandle As Integer, ByVal focusedRowHandle As Integer)
-            Me.PrevFocusedRowHandle = prevFocusedRowHandle
-            Me.FocusedRowHandle = focusedRowHandle
-        End Sub
     End Class
 End Namespace
 

@@ -284,9 +284,8 @@ Namespace SytaVan
         Private Sub Grid_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
             Dim n As Integer = If(mGrid.CurrentRow Is Nothing, -1, mGrid.CurrentRow.Index)
             If n = nRigaPrec Then Exit Sub
-            Dim a As New FocusedRowChangedEventArgs(nRigaPrec, n)
             nRigaPrec = n
-            RaiseEvent NTSFocusedRowChanged(Me, a)
+            RaiseEvent NTSFocusedRowChanged(Me, New FocusedRowChangedEventArgs)
         End Sub
     End Class
 End Namespace
