@@ -206,9 +206,21 @@ Public Class FormTest
             a.Elabora()
             a.Form.cbTipoElaborazione.SelectedIndex = 0
             a.Form.tlbInviaFile_ItemClick(a.Form.tlbInviaFile, Nothing)
+            ' The shipped lines come without a product code, the received one (the 5th record) with it:
+            ' the service's answer goes to the log, which is offered.
+            Assert.Contains("Esistono dei messaggi nel file di log del programma. Visualizzare il file?", a.Errori.ToString)
+            Assert.DoesNotContain("Invio file completato", a.Errori.ToString)
+            Assert.Equal("IT00ABC12345X;" & Today.ToString("yyyyMMdd"), File.ReadAllLines(Directory.GetFiles(a.Cartella, "*.txt").Single())(0))
+            Assert.Contains("-> Movimento: 1 Campo: Codice prodotto Errore: (Scarto) Campo obbligatorio assente", a.Uscita.ToString)
+            Assert.DoesNotContain("-> Movimento: 5 ", a.Uscita.ToString)
+
+            For Each r As DataRow In a.Movimenti.Rows
+                r("mm_prodotto_cpa") = "W200"
+            Next
+            a.Form.tlbInviaFile_ItemClick(a.Form.tlbInviaFile, Nothing)
             Assert.Contains("Invio file completato. Procedere con la stampa del registro.", a.Errori.ToString)
-            Dim file_ As String = Directory.GetFiles(a.Cartella, "*.txt").Single()
-            Assert.Equal(CLng(a.Valore("SELECT (SELECT COUNT(*) FROM MOVHHDAA WHERE mm_nomefile = 'XXXX') + (SELECT COUNT(*) FROM MOVHHACC WHERE ma_nomefile = 'XXXX')")), CLng(File.ReadAllLines(file_).Length))
+            Dim file_ As String = Directory.GetFiles(a.Cartella, "*.txt").Max()
+            Assert.Equal(1 + CLng(a.Valore("SELECT (SELECT COUNT(*) FROM MOVHHDAA WHERE mm_nomefile = 'XXXX') + (SELECT COUNT(*) FROM MOVHHACC WHERE ma_nomefile = 'XXXX')")), CLng(File.ReadAllLines(file_).Length))
             Assert.Equal(0L, CLng(a.Valore("SELECT COUNT(*) FROM MOVHHDAA WHERE LENGTH(mm_nomefile) = 12")))
 
             a.Form.cbTipoElaborazione.SelectedIndex = 1
