@@ -383,11 +383,23 @@ Namespace DevExpress.XtraGrid
         DisplayText
     End Enum
 
-    ''' <summary>The grid: a DataGridView that shows its MainView's columns.</summary>
+    ''' <summary>
+    ''' The grid: a DataGridView that shows its MainView's columns. Every move of the current cell
+    ''' goes through SetCurrentCellAddressCore (Mono raises no RowValidating): LasciaRiga comes
+    ''' before the current row is left (Cancel keeps it), CellaSpostata once the move is over, with
+    ''' the moves made inside it included. The * row is never current, since Mono loses its own new
+    ''' row as soon as its cell changes, and shows a DataView's new row twice once it is ended: the
+    ''' user's click or key on it adds an empty row to the table in its place (the * row comes back
+    ''' when the view offers it again), any other move onto it stops on the last row.
+    ''' </summary>
     Public Class GridControl
         Inherits DataGridView
         Public Property MenuManager As Object
         Public ReadOnly Property ViewCollection As New List(Of Views.Base.BaseView)
+        Friend Event LasciaRiga As CancelEventHandler
+        Friend Event CellaSpostata As EventHandler
+        Private nSpostamenti As Integer
+        Private bTasto As Boolean
         Private mView As Views.Grid.GridView
         Public Property MainView As Views.Base.BaseView
             Get
@@ -404,6 +416,38 @@ Namespace DevExpress.XtraGrid
             If mView IsNot Nothing Then mView.CreaColonne()
             MyBase.OnDataSourceChanged(e)
         End Sub
+        Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
+            nSpostamenti += 1
+            Try
+                If nSpostamenti = 1 AndAlso CurrentCellAddress.Y >= 0 AndAlso rowIndex >= 0 AndAlso rowIndex <> CurrentCellAddress.Y Then
+                    Dim e As New CancelEventArgs
+                    RaiseEvent LasciaRiga(Me, e)
+                    If e.Cancel Then Return False
+                End If
+                If rowIndex >= 0 AndAlso rowIndex = NewRowIndex Then
+                    If nSpostamenti = 1 AndAlso (throughMouseClick OrElse bTasto) Then
+                        AllowUserToAddRows = False
+                        Dim t As DataTable = CType(CType(DataSource, BindingSource).List, DataView).Table
+                        t.Rows.Add(t.NewRow())
+                    Else
+                        rowIndex -= 1
+                        If rowIndex < 0 Then columnIndex = -1
+                    End If
+                End If
+                Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
+            Finally
+                nSpostamenti -= 1
+                If nSpostamenti = 0 Then RaiseEvent CellaSpostata(Me, EventArgs.Empty)
+            End Try
+        End Function
+        Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
+            bTasto = True
+            Try
+                Return MyBase.ProcessDataGridViewKey(e)
+            Finally
+                bTasto = False
+            End Try
+        End Function
         Protected Overrides Sub OnDataError(ByVal displayErrorDialogIfNoHandler As Boolean, ByVal e As DataGridViewDataErrorEventArgs)
             ' A stored code that a combo column does not list is shown as it is.
             e.ThrowException = False
@@ -445,7 +489,7 @@ Namespace DevExpress.XtraGrid.Columns
 
         Friend Function CreaColonna() As DataGridViewColumn
             If ListaCombo IsNot Nothing Then
-                Colonna = New DataGridViewComboBoxColumn With {.DataSource = ListaCombo, .DisplayMember = DisplayMember, .ValueMember = ValueMember}
+                Colonna = New DataGridViewComboBoxColumn With {.CellTemplate = New CellaCombo, .DataSource = ListaCombo, .DisplayMember = DisplayMember, .ValueMember = ValueMember}
             Else
                 Colonna = New DataGridViewTextBoxColumn With {.MaxInputLength = If(Lunghezza > 0, Lunghezza, 32767)}
             End If
@@ -459,6 +503,29 @@ Namespace DevExpress.XtraGrid.Columns
             If OptionsColumn.AllowSort = Utils.DefaultBoolean.False Then Colonna.SortMode = DataGridViewColumnSortMode.NotSortable
             If Richiesto Then Colonna.HeaderCell.Style.Font = New Drawing.Font(Control.DefaultFont, Drawing.FontStyle.Bold)
             Return Colonna
+        End Function
+    End Class
+
+    ''' <summary>A combo cell that shows its list's DisplayMember and stores its ValueMember (Mono's does neither).</summary>
+    Friend Class CellaCombo
+        Inherits DataGridViewComboBoxCell
+        ''' <summary>The list's value in column a of the row whose column da holds valore; valore itself when none does.</summary>
+        Private Function Cerca(ByVal valore As Object, ByVal da As String, ByVal a As String) As Object
+            Dim r As DataRow = CType(DataSource, DataTable).Rows.Cast(Of DataRow).FirstOrDefault(Function(x) x(da).ToString = If(valore, "").ToString)
+            Return If(r Is Nothing, valore, r(a))
+        End Function
+        Protected Overrides Function GetFormattedValue(ByVal value As Object, ByVal rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, ByVal valueTypeConverter As TypeConverter, ByVal formattedValueTypeConverter As TypeConverter, ByVal context As DataGridViewDataErrorContexts) As Object
+            Return MyBase.GetFormattedValue(Cerca(value, ValueMember, DisplayMember), rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+        End Function
+        ''' <summary>The drop-down opens on the cell's own item.</summary>
+        Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+            MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+            With CType(DataGridView.EditingControl, ComboBox)
+                .SelectedIndex = .FindStringExact(If(initialFormattedValue, "").ToString)
+            End With
+        End Sub
+        Public Overrides Function ParseFormattedValue(ByVal formattedValue As Object, ByVal cellStyle As DataGridViewCellStyle, ByVal formattedValueTypeConverter As TypeConverter, ByVal valueTypeConverter As TypeConverter) As Object
+            Return Cerca(formattedValue, DisplayMember, ValueMember)
         End Function
     End Class
 

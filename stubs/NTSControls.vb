@@ -1,5 +1,6 @@
 ' Stand-in for the ERP framework's NTS controls, built on the DevExpress stand-in and Windows Forms,
 ' with only the members that src/ uses.
+Imports System.ComponentModel
 Imports DevExpress.XtraBars
 Imports DevExpress.XtraGrid
 Imports DevExpress.XtraGrid.Columns
@@ -164,8 +165,8 @@ Namespace SytaVan
             End Get
             Set(ByVal value As GridControl)
                 mGrid = value
-                AddHandler mGrid.RowValidating, AddressOf Grid_RowValidating
-                AddHandler mGrid.CurrentCellChanged, AddressOf Grid_CurrentCellChanged
+                AddHandler mGrid.LasciaRiga, AddressOf Grid_LasciaRiga
+                AddHandler mGrid.CellaSpostata, AddressOf Grid_CellaSpostata
                 AddHandler mGrid.Enter, Sub() Attiva(True)
                 AddHandler mGrid.Leave, Sub() Attiva(False)
             End Set
@@ -183,10 +184,14 @@ Namespace SytaVan
             End Get
         End Property
 
-        ''' <summary>The new row at the bottom is offered only while the user is in the grid.</summary>
         Private Sub Attiva(ByVal bAttiva As Boolean)
             bFocused = bAttiva
-            mGrid.AllowUserToAddRows = bAttiva AndAlso Enabled AndAlso OptionsView.NewItemRowPosition <> DevExpress.XtraGrid.Views.Grid.NewItemRowPosition.None
+            OffriRigaNuova()
+        End Sub
+
+        ''' <summary>The new row at the bottom is offered only while the user is in the grid, not on a new row already.</summary>
+        Private Sub OffriRigaNuova()
+            mGrid.AllowUserToAddRows = bFocused AndAlso Enabled AndAlso OptionsView.NewItemRowPosition <> DevExpress.XtraGrid.Views.Grid.NewItemRowPosition.None AndAlso Not Nuova(RigaVista())
         End Sub
 
         Private ReadOnly Property Origine As BindingSource
@@ -194,6 +199,11 @@ Namespace SytaVan
                 Return TryCast(mGrid.DataSource, BindingSource)
             End Get
         End Property
+
+        ''' <summary>A row added in the grid and not yet posted.</summary>
+        Private Shared Function Nuova(ByVal drv As DataRowView) As Boolean
+            Return drv IsNot Nothing AndAlso drv.Row.RowState = DataRowState.Added
+        End Function
 
         ''' <summary>The focused row's data, Nothing on the new row or without data.</summary>
         Private Function RigaVista() As DataRowView
@@ -211,7 +221,7 @@ Namespace SytaVan
 
         Public Function NTSGetCurrentDataRow() As DataRow
             Dim drv As DataRowView = RigaVista()
-            If drv Is Nothing OrElse drv.IsNew Then Return Nothing
+            If drv Is Nothing OrElse Nuova(drv) Then Return Nothing
             Return drv.Row
         End Function
 
@@ -252,6 +262,8 @@ Namespace SytaVan
             If drv Is Nothing Then Return False
             If Not Conferma(bAsk, "Cancellare la riga corrente?") Then Return False
             row = drv.Row
+            ' Mono keeps a current cell whose row is gone, so the grid lets go of it first.
+            mGrid.CurrentCell = Nothing
             source.RemoveCurrent()
             Return True
         End Function
@@ -268,20 +280,28 @@ Namespace SytaVan
             If Origine IsNot Nothing Then Origine.ResetBindings(False)
         End Sub
 
-        ''' <summary>Posts the edited row, then lets the program keep the user on it.</summary>
-        Private Sub Grid_RowValidating(ByVal sender As Object, ByVal e As DataGridViewCellCancelEventArgs)
-            If Origine Is Nothing OrElse mGrid.Rows(e.RowIndex).IsNewRow Then Exit Sub
+        ''' <summary>
+        ''' Posts the row being left (the binding source is still on it): a new row that nothing was
+        ''' typed into is dropped; an edited or new one goes to the program, which may keep the user on it.
+        ''' </summary>
+        Private Sub Grid_LasciaRiga(ByVal sender As Object, ByVal e As CancelEventArgs)
+            If Origine Is Nothing Then Exit Sub
             mGrid.EndEdit()
-            Dim drv As DataRowView = TryCast(mGrid.Rows(e.RowIndex).DataBoundItem, DataRowView)
+            Dim drv As DataRowView = TryCast(Origine.Current, DataRowView)
             If drv Is Nothing Then Exit Sub
             drv.EndEdit()
+            If Nuova(drv) AndAlso drv.Row.ItemArray.All(Function(v) IsDBNull(v)) Then
+                drv.Delete()
+                Exit Sub
+            End If
             If drv.Row.RowState = DataRowState.Unchanged OrElse drv.Row.RowState = DataRowState.Detached Then Exit Sub
-            Dim a As New RowAllowEventArgs(e.RowIndex, True)
+            Dim a As New RowAllowEventArgs(Origine.Position, True)
             RaiseEvent NTSBeforeRowUpdate(Me, a)
             e.Cancel = Not a.Allow
         End Sub
 
-        Private Sub Grid_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub Grid_CellaSpostata(ByVal sender As Object, ByVal e As EventArgs)
+            OffriRigaNuova()
             Dim n As Integer = If(mGrid.CurrentRow Is Nothing, -1, mGrid.CurrentRow.Index)
             If n = nRigaPrec Then Exit Sub
             nRigaPrec = n

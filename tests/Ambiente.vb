@@ -65,23 +65,35 @@ Public Class Ambiente
         End Get
     End Property
 
-    ''' <summary>The binding source behind a grid, as the user moves in it.</summary>
+    ''' <summary>The binding source behind a grid.</summary>
     Public Function Origine(ByVal grid As NTSGrid) As BindingSource
         Return CType(grid.DataSource, BindingSource)
-    End Function
-
-    ''' <summary>The user leaves the grid's edited row at that position: the form's handler runs.</summary>
-    Public Function LasciaRiga(ByVal grid As NTSGrid, ByVal nPos As Integer) As Boolean
-        Origine(grid).Position = nPos
-        Dim e As New DevExpress.XtraGrid.Views.Base.RowAllowEventArgs(nPos, True)
-        Dim nome As String = If(grid Is Form.GVMovimenti, "GRVMovimenti", "GRVGaranzie") & "_NTSBeforeRowUpdate"
-        GetType(FRM15RACC).GetMethod(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Form, New Object() {grid.MainView, e})
-        Return e.Allow
     End Function
 
     ''' <summary>The user puts the focus on the grid.</summary>
     Public Sub Entra(ByVal grid As NTSGrid)
         GetType(Control).GetMethod("OnEnter", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, New Object() {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The user moves to the cell of the row and types the text in it (for a combo, the item's text).</summary>
+    Public Sub Scrivi(ByVal grid As NTSGrid, ByVal nRiga As Integer, ByVal campo As String, ByVal testo As String)
+        grid.CurrentCell = grid(grid.Columns(campo).Index, nRiga)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = testo
+    End Sub
+
+    ''' <summary>The user presses the key in the grid.</summary>
+    Public Sub Tasto(ByVal grid As NTSGrid, ByVal tasto As Keys)
+        GetType(DataGridView).GetMethod("ProcessDataGridViewKey", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, New Object() {New KeyEventArgs(tasto)})
+    End Sub
+
+    ''' <summary>The user clicks the grid's cell in that column (in view) and row.</summary>
+    Public Sub Clicca(ByVal grid As NTSGrid, ByVal campo As String, ByVal nRiga As Integer)
+        Dim r As Drawing.Rectangle = grid.GetCellDisplayRectangle(grid.Columns(campo).Index, nRiga, False)
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, r.X + r.Width \ 2, r.Y + r.Height \ 2, 0)
+        For Each evento As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(evento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, New Object() {e})
+        Next
     End Sub
 
     Public Function Valore(ByVal sql As String) As Object

@@ -54,32 +54,52 @@ Public Class FormTest
     End Sub
 
     <Fact>
-    Public Sub ModificaMovimento_CompilaDaArticoloEContoERinumeraAllUscitaDallaRiga()
+    Public Sub ModificaMovimento_NellaGrigliaCompilaERinumeraAllUscitaDallaRiga()
         Using a As New Ambiente
             a.Elabora()
             a.Cle.UMCartoneScatola = "CRT"
-            Dim bs As BindingSource = a.Origine(a.Form.GVMovimenti)
-            Dim nuova As DataRowView = CType(bs.AddNew(), DataRowView)
-            nuova("mm_dataspedizione") = New Date(2026, 11, 10)
-            nuova("mm_codart") = "vino75"
-            nuova("mm_quant") = 2
-            nuova("mm_conto") = 200
-            nuova("mm_tipodocumento") = "EAD"
-            nuova("mm_accisaerariale") = 40
-            nuova.EndEdit()
-            Dim r As DataRow = nuova.Row
+            Dim g As NTSGrid = a.Form.GVMovimenti
+            Assert.Equal("Inserimento", g(g.Columns("mm_tiporichiesta").Index, 0).FormattedValue)
+            ' A movement typed in the * row, then the user goes to another row.
+            Dim n As Integer = a.Movimenti.Rows.Count
+            a.Entra(g)
+            a.Clicca(g, "mm_codart", g.NewRowIndex)
+            a.Scrivi(g, n, "mm_dataspedizione", "11/10/2026")
+            a.Scrivi(g, n, "mm_codart", "vino75")
+            a.Scrivi(g, n, "mm_quant", "2")
+            a.Scrivi(g, n, "mm_conto", "200")
+            a.Scrivi(g, n, "mm_tipodocumento", "EAD-Documento di accompagnamento per la circolazione in sospensione di accisa")
+            a.Scrivi(g, n, "mm_accisaerariale", "40")
+            g.CurrentCell = g(0, 0)
+            Dim r As DataRow = a.Movimenti.Rows(n)
             Assert.Equal("0001|P|C|I", r("codditt") & "|" & r("mm_tiporegistro") & "|" & r("mm_tiporecord") & "|" & r("mm_tiporichiesta"))
             Assert.Equal("VINO75|W200|22042179|12", r("mm_codart") & "|" & r("mm_prodotto_cpa") & "|" & r("mm_prodotto_nc") & "|" & r("mm_numeroconfezioni"))
             Assert.Equal(2.6D, CDec(r("mm_qta_kg")))
             Assert.Equal(1.5D, CDec(r("mm_qta_lt_idrati")))
             Assert.Equal(0.125D, CDec(r("mm_volumeconfezioni")))
             Assert.Equal("Weinhaus Berg|DE00WH|EX", r("mm_descr1") & "|" & r("mm_accisaintestatario") & "|" & r("mm_siglacee"))
-            Assert.Equal("016|S", r("mm_causalemovimentazione") & "|" & r("mm_tipomovimentazione"))
-
-            Assert.True(a.LasciaRiga(a.Form.GVMovimenti, bs.IndexOf(nuova)))
+            Assert.Equal("EAD|016|S", r("mm_tipodocumento") & "|" & r("mm_causalemovimentazione") & "|" & r("mm_tipomovimentazione"))
             Assert.Equal(DataRowState.Unchanged, r.RowState)
             Assert.Equal({0L, 1L, 2L, 3L}, a.Movimenti.Select("mm_dataspedizione = #11/10/2026#", "mm_progressivorecord").Select(Function(x) CLng(x("mm_progressivorecord"))))
             Assert.Equal(270D, CDec(a.Garanzie.Select("ma_datagaranzia = #11/10/2026#")(0)("ma_impegnato")))
+            Assert.Equal(a.Movimenti.Rows.Count + 1, g.Rows.Count)
+
+            ' A combo opened and left as it is keeps its item.
+            g.CurrentCell = g(g.Columns("mm_tipodocumento").Index, 2)
+            g.BeginEdit(True)
+            g.CurrentCell = g(3, 0)
+            Assert.Equal("DDT", a.Movimenti.Rows(2)("mm_tipodocumento"))
+
+            ' A new row left untouched is dropped; a date changed moves the row to its day.
+            a.Clicca(g, "mm_codart", g.NewRowIndex)
+            a.Scrivi(g, 3, "mm_dataspedizione", "11/09/2026")
+            Assert.Equal(n + 1, a.Movimenti.Rows.Count)
+            g.CurrentCell = g(0, 0)
+            Assert.Equal(1L, CLng(a.Movimenti.Rows(3)("mm_progressivorecord")))
+            Assert.Equal(New Date(2026, 11, 9), CDate(a.Garanzie.Select("", "ma_datagaranzia")(0)("ma_datagaranzia")))
+            Assert.Equal("", a.Errori.ToString)
+            ' The form then closes with the user on a new row.
+            a.Clicca(g, "mm_codart", g.NewRowIndex)
         End Using
     End Sub
 
@@ -87,16 +107,20 @@ Public Class FormTest
     Public Sub ModificaGaranzia_NuovaRigaHaDittaEDataEResta()
         Using a As New Ambiente
             a.Elabora()
-            Dim bs As BindingSource = a.Origine(a.Form.GVGaranzie)
+            Dim g As NTSGrid = a.Form.GVGaranzie
             Dim n As Integer = a.Garanzie.Rows.Count
-            Dim nuova As DataRowView = CType(bs.AddNew(), DataRowView)
-            nuova("ma_impegnato") = 10
-            nuova.EndEdit()
-            Assert.True(a.LasciaRiga(a.Form.GVGaranzie, bs.IndexOf(nuova)))
+            a.Entra(g)
+            g.CurrentCell = g(0, n - 1)
+            a.Tasto(g, Keys.Down)
+            a.Scrivi(g, n, "ma_impegnato", "10")
+            g.CurrentCell = g(0, 0)
             Assert.Equal(n + 1, a.Garanzie.Rows.Count)
-            Assert.Equal("0001", CStr(nuova.Row("codditt")))
-            Assert.Equal(Today, CDate(nuova.Row("ma_datagaranzia")))
-            Assert.Equal(DataRowState.Unchanged, nuova.Row.RowState)
+            Dim r As DataRow = a.Garanzie.Rows(n)
+            Assert.Equal("0001|10", r("codditt") & "|" & CDec(r("ma_impegnato")))
+            Assert.Equal(Today, CDate(r("ma_datagaranzia")))
+            Assert.Equal(DataRowState.Unchanged, r.RowState)
+            Assert.Equal(n + 2, g.Rows.Count)
+            Assert.Equal("", a.Errori.ToString)
         End Using
     End Sub
 
@@ -104,14 +128,20 @@ Public Class FormTest
     Public Sub CancellaRiga_TogliLaRigaDellaGrigliaAttivaERinumera()
         Using a As New Ambiente
             a.Elabora()
-            Dim bs As BindingSource = a.Origine(a.Form.GVMovimenti)
+            Dim g As NTSGrid = a.Form.GVMovimenti
             Dim n As Integer = a.Movimenti.Rows.Count
             Dim prima As DataRow = a.Movimenti.Select("mm_dataspedizione = #11/10/2026# AND mm_progressivorecord = 1")(0)
-            bs.Position = a.Movimenti.Rows.IndexOf(prima)
-            a.Entra(a.Form.GVMovimenti)
+            a.Entra(g)
+            g.CurrentCell = g(0, a.Movimenti.Rows.IndexOf(prima))
             a.Form.tlbRecordCancella_ItemClick(a.Form.tlbRecordCancella, Nothing)
             Assert.Equal(n - 1, a.Movimenti.Rows.Count)
             Assert.Equal(1L, CLng(a.Movimenti.Select("mm_dataspedizione = #11/10/2026# AND mm_tipomovimentazione = 'S'")(0)("mm_progressivorecord")))
+            ' The last row, with the * row under it: the focus goes to the row above.
+            g.CurrentCell = g(3, n - 2)
+            a.Form.tlbRecordCancella_ItemClick(a.Form.tlbRecordCancella, Nothing)
+            Assert.Equal(n - 2, a.Movimenti.Rows.Count)
+            Assert.Equal(New Drawing.Point(0, n - 3), g.CurrentCellAddress)
+            Assert.Equal("", a.Errori.ToString.Replace("Cancellare la riga corrente?", "").Trim)
         End Using
     End Sub
 
@@ -135,17 +165,19 @@ Public Class FormTest
     Public Sub RiordinaRighe_SalvaERiordinaPerDataEProgressivo()
         Using a As New Ambiente
             a.Elabora()
-            Dim bs As BindingSource = a.Origine(a.Form.GVMovimenti)
-            Dim nuova As DataRowView = CType(bs.AddNew(), DataRowView)
-            nuova("mm_dataspedizione") = New Date(2026, 11, 2)
-            nuova("mm_codart") = "SFUSO"
-            nuova.EndEdit()
-            bs.Position = bs.IndexOf(nuova)
+            Dim g As NTSGrid = a.Form.GVMovimenti
+            Dim n As Integer = a.Movimenti.Rows.Count
+            a.Entra(g)
+            a.Clicca(g, "mm_codart", n)
+            a.Scrivi(g, n, "mm_dataspedizione", "11/02/2026")
+            a.Scrivi(g, n, "mm_codart", "SFUSO")
+            g.EndEdit()
             a.Form.tlbRiordinarighe_ItemClick(a.Form.tlbRiordinarighe, Nothing)
             Assert.Equal(New Date(2026, 11, 2), CDate(a.Movimenti.Rows(0)("mm_dataspedizione")))
             Assert.Equal(1L, CLng(a.Movimenti.Rows(0)("mm_progressivorecord")))
             Dim date_ = a.Movimenti.Rows.Cast(Of DataRow).Select(Function(r) CDate(r("mm_dataspedizione"))).ToList
             Assert.Equal(date_.OrderBy(Function(d) d), date_)
+            Assert.Equal(a.Movimenti.Rows.Count + 1, g.Rows.Count)
         End Using
     End Sub
 
@@ -156,8 +188,8 @@ Public Class FormTest
             CType(a.Form.tlbNoRinumera, DevExpress.XtraBars.BarCheckItem).Checked = True
             a.Form.tlbNoRinumera_ItemClick(a.Form.tlbNoRinumera, Nothing)
             Dim r As DataRow = a.Movimenti.Select("mm_dataspedizione = #11/10/2026# AND mm_progressivorecord = 2")(0)
-            r("mm_dataspedizione") = New Date(2026, 11, 3)
-            Assert.True(a.LasciaRiga(a.Form.GVMovimenti, a.Movimenti.Rows.IndexOf(r)))
+            a.Scrivi(a.Form.GVMovimenti, a.Movimenti.Rows.IndexOf(r), "mm_dataspedizione", "11/03/2026")
+            a.Form.GVMovimenti.CurrentCell = a.Form.GVMovimenti(0, 0)
             Assert.Equal(2L, CLng(r("mm_progressivorecord")))
             Assert.Equal(New Date(2026, 11, 3), CDate(a.Garanzie.Select("", "ma_datagaranzia")(0)("ma_datagaranzia")))
         End Using
