@@ -272,8 +272,8 @@ Public Class FormTest
         End Using
     End Sub
 
-    ' Mono's SendKeys does not deliver the F1 that the Guida button sends (the F1 key itself does).
-    <Fact(Skip:="SendKeys.Send does not deliver keys under Mono")>
+    ' Mono's SendKeys turns the F1 that the Guida button sends into the key P (the F1 key itself works).
+    <Fact(Skip:="Mono's SendKeys sends {F1} as the key P")>
     Public Sub Guida_F1RaggiungeLaGuidaDellHost()
         Using a As New Ambiente
             a.Form.Show()
