@@ -491,7 +491,7 @@ Namespace DevExpress.XtraGrid.Columns
             If ListaCombo IsNot Nothing Then
                 Colonna = New DataGridViewComboBoxColumn With {.CellTemplate = New CellaCombo, .DataSource = ListaCombo, .DisplayMember = DisplayMember, .ValueMember = ValueMember}
             Else
-                Colonna = New DataGridViewTextBoxColumn With {.MaxInputLength = If(Lunghezza > 0, Lunghezza, 32767)}
+                Colonna = New DataGridViewTextBoxColumn With {.CellTemplate = New CellaTesto, .MaxInputLength = If(Lunghezza > 0, Lunghezza, 32767)}
             End If
             Colonna.Name = Name
             Colonna.DataPropertyName = FieldName
@@ -503,6 +503,20 @@ Namespace DevExpress.XtraGrid.Columns
             If OptionsColumn.AllowSort = Utils.DefaultBoolean.False Then Colonna.SortMode = DataGridViewColumnSortMode.NotSortable
             If Richiesto Then Colonna.HeaderCell.Style.Font = New Drawing.Font(Control.DefaultFont, Drawing.FontStyle.Bold)
             Return Colonna
+        End Function
+    End Class
+
+    ''' <summary>
+    ''' A text cell that reads a decimal column's text in its own display format, and no text as no
+    ''' value (Mono's reads neither, its bound cells knowing no value type).
+    ''' </summary>
+    Friend Class CellaTesto
+        Inherits DataGridViewTextBoxCell
+        Public Overrides Function ParseFormattedValue(ByVal formattedValue As Object, ByVal cellStyle As DataGridViewCellStyle, ByVal formattedValueTypeConverter As TypeConverter, ByVal valueTypeConverter As TypeConverter) As Object
+            Dim t As DataTable = CType(CType(DataGridView.DataSource, BindingSource).List, DataView).Table
+            If t.Columns(OwningColumn.DataPropertyName).DataType IsNot GetType(Decimal) Then Return MyBase.ParseFormattedValue(formattedValue, cellStyle, formattedValueTypeConverter, valueTypeConverter)
+            If formattedValue.ToString.Trim = "" Then Return DBNull.Value
+            Return Decimal.Parse(formattedValue.ToString, Globalization.NumberStyles.Number)
         End Function
     End Class
 

@@ -120,6 +120,11 @@ Public Class FormTest
             Assert.Equal(Today, CDate(r("ma_datagaranzia")))
             Assert.Equal(DataRowState.Unchanged, r.RowState)
             Assert.Equal(n + 2, g.Rows.Count)
+            ' An amount edited as the grid shows it, and one cleared.
+            a.Scrivi(g, 1, "ma_disponibile", "1,234.50")
+            a.Scrivi(g, 1, "ma_svincolato", "")
+            g.CurrentCell = g(0, 0)
+            Assert.Equal("1234.50|", CDec(a.Garanzie.Rows(1)("ma_disponibile")).ToString(Globalization.CultureInfo.InvariantCulture) & "|" & NTSCStr(a.Garanzie.Rows(1)("ma_svincolato")))
             Assert.Equal("", a.Errori.ToString)
         End Using
     End Sub
