@@ -386,19 +386,16 @@ Namespace DevExpress.XtraGrid
     ''' <summary>
     ''' The grid: a DataGridView that shows its MainView's columns. Every move of the current cell
     ''' goes through SetCurrentCellAddressCore (Mono raises no RowValidating): LasciaRiga comes
-    ''' before the current row is left (Cancel keeps it), CellaSpostata once the move is over, with
-    ''' the moves made inside it included. The * row is never current, since Mono loses its own new
-    ''' row as soon as its cell changes, and shows a DataView's new row twice once it is ended: the
-    ''' user's click or key on it adds an empty row to the table in its place (the * row comes back
-    ''' when the view offers it again), any other move onto it stops on the last row.
+    ''' before the current row is left (Cancel keeps it). The * row is never current, since Mono
+    ''' loses its own new row as soon as its cell changes, and shows a DataView's new row twice once
+    ''' it is ended: the user's click or key on it adds an empty row to the table in its place (the
+    ''' * row comes back when the view offers it again), any other move onto it stops on the last row.
     ''' </summary>
     Public Class GridControl
         Inherits DataGridView
         Public Property MenuManager As Object
         Public ReadOnly Property ViewCollection As New List(Of Views.Base.BaseView)
         Friend Event LasciaRiga As CancelEventHandler
-        Friend Event CellaSpostata As EventHandler
-        Private nSpostamenti As Integer
         Private bTasto As Boolean
         Private mView As Views.Grid.GridView
         Public Property MainView As Views.Base.BaseView
@@ -417,28 +414,22 @@ Namespace DevExpress.XtraGrid
             MyBase.OnDataSourceChanged(e)
         End Sub
         Protected Overrides Function SetCurrentCellAddressCore(ByVal columnIndex As Integer, ByVal rowIndex As Integer, ByVal setAnchorCellAddress As Boolean, ByVal validateCurrentCell As Boolean, ByVal throughMouseClick As Boolean) As Boolean
-            nSpostamenti += 1
-            Try
-                If nSpostamenti = 1 AndAlso CurrentCellAddress.Y >= 0 AndAlso rowIndex >= 0 AndAlso rowIndex <> CurrentCellAddress.Y Then
-                    Dim e As New CancelEventArgs
-                    RaiseEvent LasciaRiga(Me, e)
-                    If e.Cancel Then Return False
+            If CurrentCellAddress.Y >= 0 AndAlso rowIndex >= 0 AndAlso rowIndex <> CurrentCellAddress.Y Then
+                Dim e As New CancelEventArgs
+                RaiseEvent LasciaRiga(Me, e)
+                If e.Cancel Then Return False
+            End If
+            If rowIndex >= 0 AndAlso rowIndex = NewRowIndex Then
+                If throughMouseClick OrElse bTasto Then
+                    AllowUserToAddRows = False
+                    Dim t As DataTable = CType(CType(DataSource, BindingSource).List, DataView).Table
+                    t.Rows.Add(t.NewRow())
+                Else
+                    rowIndex -= 1
+                    If rowIndex < 0 Then columnIndex = -1
                 End If
-                If rowIndex >= 0 AndAlso rowIndex = NewRowIndex Then
-                    If nSpostamenti = 1 AndAlso (throughMouseClick OrElse bTasto) Then
-                        AllowUserToAddRows = False
-                        Dim t As DataTable = CType(CType(DataSource, BindingSource).List, DataView).Table
-                        t.Rows.Add(t.NewRow())
-                    Else
-                        rowIndex -= 1
-                        If rowIndex < 0 Then columnIndex = -1
-                    End If
-                End If
-                Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
-            Finally
-                nSpostamenti -= 1
-                If nSpostamenti = 0 Then RaiseEvent CellaSpostata(Me, EventArgs.Empty)
-            End Try
+            End If
+            Return MyBase.SetCurrentCellAddressCore(columnIndex, rowIndex, setAnchorCellAddress, validateCurrentCell, throughMouseClick)
         End Function
         Protected Overrides Function ProcessDataGridViewKey(ByVal e As KeyEventArgs) As Boolean
             bTasto = True

@@ -166,7 +166,7 @@ Namespace SytaVan
             Set(ByVal value As GridControl)
                 mGrid = value
                 AddHandler mGrid.LasciaRiga, AddressOf Grid_LasciaRiga
-                AddHandler mGrid.CellaSpostata, AddressOf Grid_CellaSpostata
+                AddHandler mGrid.CurrentCellChanged, AddressOf Grid_CurrentCellChanged
                 AddHandler mGrid.Enter, Sub() Attiva(True)
                 AddHandler mGrid.Leave, Sub() Attiva(False)
             End Set
@@ -300,7 +300,7 @@ Namespace SytaVan
             e.Cancel = Not a.Allow
         End Sub
 
-        Private Sub Grid_CellaSpostata(ByVal sender As Object, ByVal e As EventArgs)
+        Private Sub Grid_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs)
             OffriRigaNuova()
             Dim n As Integer = If(mGrid.CurrentRow Is Nothing, -1, mGrid.CurrentRow.Index)
             If n = nRigaPrec Then Exit Sub

@@ -64,6 +64,7 @@ Public Class FormTest
             Dim n As Integer = a.Movimenti.Rows.Count
             a.Entra(g)
             a.Clicca(g, "mm_codart", g.NewRowIndex)
+            Assert.Equal(New Drawing.Point(0, n), g.CurrentCellAddress)
             a.Scrivi(g, n, "mm_dataspedizione", "11/10/2026")
             a.Scrivi(g, n, "mm_codart", "vino75")
             a.Scrivi(g, n, "mm_quant", "2")
