@@ -23,8 +23,8 @@ Public Class CLD15RACC
         Dim nRec As Integer
 
         Try
-            sSQL = "INSERT INTO TTHHST33 (instid, tt_conto, tt_descr1, tt_descr2, tt_citta, tt_codfis, tt_pariva, tt_netto) "
-            sSQL = sSQL & "SELECT " & Instid & ", cu_conto, an_descr1, an_descr2, an_citta, an_codfis, an_pariva, SUM(cu_netto) "
+            sSQL = "INSERT INTO TTHHST33 (instid, codditt, tt_conto, tt_descr1, tt_descr2, tt_citta, tt_codfis, tt_pariva, tt_netto) "
+            sSQL = sSQL & "SELECT " & Instid & ", " & CStrSQL(strDitta) & ", cu_conto, an_descr1, an_descr2, an_citta, an_codfis, an_pariva, SUM(cu_netto) "
             sSQL = sSQL & "FROM movhhconf, anagra "
             sSQL = sSQL & "WHERE movhhconf.codditt = " & CStrSQL(strDitta) & " AND anagra.codditt = " & CStrSQL(strDitta) & " AND cu_conto = an_conto AND cu_anno = " & Anno
             sSQL = sSQL & " GROUP BY cu_conto, an_descr1, an_descr2, an_citta, an_codfis, an_pariva;"
@@ -65,7 +65,7 @@ Public Class CLD15RACC
         Dim sSQL As String = ""
 
         Try
-            sSQL = "DELETE TABHHACCISA WHERE codditt = " & CStrSQL(strDitta)
+            sSQL = "DELETE TABHHACCISA WHERE codditt = " & CStrSQL(strDitta) & " AND tb_prova='S'"
             nRecord = Execute(sSQL)
             sSQL = "UPDATE TABHHACCISA SET tb_stampato='S' WHERE codditt = " & CStrSQL(strDitta) & " AND tb_prova='N'"
             nRecord = Execute(sSQL)
@@ -949,7 +949,7 @@ Public Class CLD15RACC
                 sSQL += $", {CDblSQL(row("mm_volumeconfezioni"))}"
                 sSQL += $", {NTSCInt(row("mm_numeroconfezioni"))}"
                 sSQL += $", {CStrSQL(row("mm_tipodocumento"))}"
-                sSQL += $", ISNULL({CStrSQL(row("mm_hhnumdaa"))}, ' ')"
+                sSQL += $", ISNULL({CStrSQL(row("mm_numerodocumento"))}, ' ')"
                 sSQL += $", {CDblSQL(row("mm_mostolitriiniziale"))}"
                 sSQL += $", {CDblSQL(row("mm_mostolitrifinale"))}"
                 sSQL += $", {CDblSQL(row("mm_ettogrado"))}"

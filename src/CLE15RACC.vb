@@ -363,7 +363,7 @@ Public Class CLE15RACC
                 Exit Function
             End If
 
-            If nRow > dsShared.Tables("MOVIMENTI").Rows.Count Then
+            If nRow >= dsShared.Tables("MOVIMENTI").Rows.Count Then
                 RecordSalva = False
                 Exit Function
             End If
@@ -464,7 +464,7 @@ Public Class CLE15RACC
                 Exit Function
             End If
 
-            If nRow > dsShared.Tables("GARANZIE").Rows.Count Then
+            If nRow >= dsShared.Tables("GARANZIE").Rows.Count Then
                 RecordSalvaGAR = False
                 Exit Function
             End If
@@ -745,11 +745,10 @@ Public Class CLE15RACC
                         End If
                     Next
 
-                    ' There is no check on ArrayAliquota(0).dHlitri here, so index 0 is always
-                    ' passed to oCld.Inserimento, even when no rate was collected.
+                    ' As in the block above, nothing is written when no hectolitres were collected.
                     appo1 = UBound(ArrayAliquota)
                     appo = 0
-                    Do While appo <= appo1
+                    Do While appo <= appo1 And ArrayAliquota(0).dHlitri <> 0
                         nProgA = nProgA + 1
 
                         If Definitiva = True Then
@@ -1402,7 +1401,8 @@ Public Class CLE15RACC
     Public Overridable Function AfterColUpdate_MOV_mm_quant(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs) As Boolean
         Dim dQuant As Decimal = 0
         Try
-            ' Uses the article in dttArti, which must still be the one of this row.
+            ' dttArti is loaded with this row's article first.
+            GetMemDttArti(NTSCStr(e.Row("mm_codart")))
             dQuant = NTSCDec(e.ProposedValue)
             If dQuant > 0 Then
                 Dim UMCpg As New List(Of String)(UMCartoneScatola.Split(CChar(";")))

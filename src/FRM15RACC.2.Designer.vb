@@ -1419,7 +1419,7 @@ Partial Class FRM15RACC
         Me.mm_mostolitrifinale.AppearanceCell.Options.UseBackColor = True
         Me.mm_mostolitrifinale.AppearanceCell.Options.UseTextOptions = True
         Me.mm_mostolitrifinale.AppearanceCell.TextOptions.WordWrap = DevExpress.Utils.WordWrap.NoWrap
-        Me.mm_mostolitrifinale.Caption = "Tipo doc."
+        Me.mm_mostolitrifinale.Caption = "Mosto lt fin."
         Me.mm_mostolitrifinale.Enabled = True
         Me.mm_mostolitrifinale.FieldName = "mm_mostolitrifinale"
         Me.mm_mostolitrifinale.FilterMode = DevExpress.XtraGrid.ColumnFilterMode.DisplayText

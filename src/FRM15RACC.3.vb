@@ -250,7 +250,7 @@ Partial Public Class FRM15RACC
             mm_note.NTSSetParamSTR(oMenu, "Note", 800, True)
             mm_tipomovimentazione.NTSSetParamCMB(oMenu, "Tipo movim.", dtMovimentazione, "val", "cod")
             mm_causalemovimentazione.NTSSetParamNUM(oMenu, "Causale mov.", "0", 3, 0, 999)
-            mm_codart.NTSSetParamSTRTabe(oMenu, "Codice articolo", 1, True)
+            mm_codart.NTSSetParamSTRTabe(oMenu, "Codice articolo", 50, True)
             mm_quant.NTSSetParamNUM(oMenu, "Quantità", oApp.FormatQta, 13)
             mm_dataspedizione.NTSSetParamDATA(oMenu, "Data spedizione", False)
             mm_dataemissione.NTSSetParamDATA(oMenu, "Data emissione", True)

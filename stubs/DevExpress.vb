@@ -509,6 +509,11 @@ Namespace DevExpress.XtraGrid.Columns
             If formattedValue.ToString.Trim = "" Then Return DBNull.Value
             Return Decimal.Parse(formattedValue.ToString, Globalization.NumberStyles.Number)
         End Function
+        ''' <summary>The editor takes the column's length (Mono's cells keep none of it).</summary>
+        Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+            MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+            CType(DataGridView.EditingControl, TextBox).MaxLength = CType(OwningColumn, DataGridViewTextBoxColumn).MaxInputLength
+        End Sub
     End Class
 
     ''' <summary>A combo cell that shows its list's DisplayMember and stores its ValueMember (Mono's does neither).</summary>

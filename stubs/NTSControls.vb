@@ -125,7 +125,7 @@ Namespace SytaVan
             Imposta(caption, length, "")
         End Sub
         Public Sub NTSSetParamSTRTabe(ByVal menu As CLE__MENU, ByVal caption As String, ByVal length As Integer, ByVal bAllowEmpty As Boolean)
-            Imposta(caption, 0, "")
+            Imposta(caption, length, "")
         End Sub
         Public Sub NTSSetParamNUM(ByVal menu As CLE__MENU, ByVal caption As String, ByVal format As String, ByVal length As Integer, Optional ByVal min As Decimal = 0, Optional ByVal max As Decimal = 0)
             Imposta(caption, length, format)

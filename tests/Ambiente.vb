@@ -79,7 +79,15 @@ Public Class Ambiente
     Public Sub Scrivi(ByVal grid As NTSGrid, ByVal nRiga As Integer, ByVal campo As String, ByVal testo As String)
         grid.CurrentCell = grid(grid.Columns(campo).Index, nRiga)
         grid.BeginEdit(True)
-        grid.EditingControl.Text = testo
+        If TypeOf grid.EditingControl Is TextBox Then
+            ' A text cell gets the text key by key, as far as its length lets it in.
+            grid.EditingControl.Text = ""
+            For Each c As Char In testo
+                GetType(TextBoxBase).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid.EditingControl, New Object() {Message.Create(grid.EditingControl.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+            Next
+        Else
+            grid.EditingControl.Text = testo
+        End If
     End Sub
 
     ''' <summary>The user presses the key in the grid.</summary>

@@ -23,17 +23,24 @@ Public Class EntitaTest
             Assert.Equal("S|S", a.Valore("SELECT tm_hhstaracc FROM TESTMAG WHERE tm_numdoc = 9") & "|" & a.Valore("SELECT tb_staracc FROM TABHHLC"))
             Assert.Equal(0L, CLng(a.Valore("SELECT COUNT(*) FROM TABHHACCISA WHERE tb_prova <> 'N'")))
             Assert.False(a.Cle.CreazioneMovimenti(Inizio, Fine, True))
+            ' The next run keeps the definitive entries.
+            Assert.Equal(4L, CLng(a.Valore("SELECT COUNT(*) FROM TABHHACCISA WHERE tb_prova = 'N'")))
         End Using
     End Sub
 
     <Fact>
-    Public Sub CreazioneMovimenti_SommaGliEttolitriDellaStessaAliquota()
+    Public Sub CreazioneMovimenti_SommaGliEttolitriDellaStessaAliquotaESaltaLaLiberazioneSenzaEttolitri()
         Using a As New Ambiente
             a.Db.Execute("INSERT INTO MOVMAG VALUES ('0001', 'B', 2026, 'A', 9, 3, 'VINO75', 50, NULL)")
+            ' A release of an article with no rate gives no hectolitres.
+            a.Db.Execute("INSERT INTO TESTMAG VALUES ('0001', 'B', 2026, 'A', 10, '2026-10-15 00:00:00', 100, 0, 'DAA10', 'N', 10, '', '2026-10-15 00:00:00', NULL)")
+            a.Db.Execute("INSERT INTO MOVMAG VALUES ('0001', 'B', 2026, 'A', 10, 1, 'NONCE', 10, NULL)")
+            a.Db.Execute("INSERT INTO TABHHLC VALUES ('0001', 'DAA10', '2026-11-26 00:00:00', 'N')")
             a.Cle.LeggiProgressiviCauzione()
             a.Cle.CreazioneMovimenti(Inizio, Fine, False)
             Dim righe As DataTable = a.Db.OpenRecordset("SELECT * FROM TABHHACCISA WHERE tb_movimento = 'S' ORDER BY tb_progr")
             Assert.Equal({1.5D, 1D}, righe.Rows.Cast(Of DataRow).Select(Function(r) CDec(r("tb_hlitri"))))
+            Assert.Equal(0L, CLng(a.Valore("SELECT COUNT(*) FROM TABHHACCISA WHERE tb_numdaa = 'DAA10'")))
         End Using
     End Sub
 
@@ -44,7 +51,7 @@ Public Class EntitaTest
             a.Cle.CreazioneTabellaRiepilogo("", 2026, 0, 999, "")
             Dim t As DataTable = a.Db.OpenRecordset("SELECT * FROM TTHHST33 WHERE instid = " & a.Cle.lIITT)
             Assert.Equal(1, t.Rows.Count)
-            Assert.Equal("100|Enoteca Rossi|Verona|01234567890|1000", t.Rows(0)("tt_conto") & "|" & t.Rows(0)("tt_descr1") & "|" & t.Rows(0)("tt_citta") & "|" & t.Rows(0)("tt_pariva") & "|" & CDec(t.Rows(0)("tt_netto")))
+            Assert.Equal("100|Enoteca Rossi|Verona|01234567890|1000|2.5", t.Rows(0)("tt_conto") & "|" & t.Rows(0)("tt_descr1") & "|" & t.Rows(0)("tt_citta") & "|" & t.Rows(0)("tt_pariva") & "|" & CDec(t.Rows(0)("tt_netto")) & "|" & CDec(t.Rows(0)("tt_supvitata")))
         End Using
     End Sub
 
@@ -155,6 +162,10 @@ Public Class EntitaTest
             Assert.Equal("S|220429|0.75", r("mm_tipostoccaggio") & "|" & r("mm_prodotto_nc") & "|" & CDec(r("mm_volumeconfezioni")))
             r("mm_quant") = 0
             Assert.Equal("0|2.6", r("mm_numeroconfezioni") & "|" & CDec(r("mm_qta_kg")))
+            ' Another row's quantity is worked out with that row's own article.
+            Dim r2 As DataRow = a.Movimenti.Select("mm_codart = 'VINO75'")(0)
+            r2("mm_quant") = 4
+            Assert.Equal("5.2|3.00", CDec(r2("mm_qta_kg")) & "|" & CDec(r2("mm_qta_lt_idrati")))
 
             r("mm_conto") = 0
             Assert.Equal("||", r("mm_descr1") & "|" & r("mm_accisaintestatario") & "|" & r("mm_siglacee"))
@@ -191,7 +202,9 @@ Public Class EntitaTest
     Public Sub SalvaMovimenti_AggiornaOInserisceSecondoLaChiaveETornaIndietroSeFallisce()
         Using a As New Ambiente
             a.Elabora()
+            a.Movimenti.Select("mm_tipodocumento = 'ROR' AND mm_hhtipork = 'B'")(0)("mm_numerodocumento") = "12/A"
             Assert.True(a.Cle.SalvaMovimenti(Inizio, Fine))
+            Assert.Equal(1L, CLng(a.Valore("SELECT COUNT(*) FROM MOVHHDAA WHERE mm_tipodocumento = 'ROR' AND mm_numerodocumento = '12/A'")))
             Dim n As Object = a.Valore("SELECT COUNT(*) FROM MOVHHDAA")
             Assert.True(a.Cle.SalvaMovimenti(Inizio, Fine))
             Assert.Equal(CLng(n), CLng(a.Valore("SELECT COUNT(*) FROM MOVHHDAA")))
