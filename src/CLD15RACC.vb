@@ -53,8 +53,7 @@ Public Class CLD15RACC
         Try
             sSQL = "SELECT tb_progacc, tb_cauzione, tb_garanzia1, tb_garanzia2, tb_garanzia3, tb_saldo, tb_saldoprecc, tb_saldoprecs FROM TABHHDIBE WHERE codditt = " & CStrSQL(strDitta) & " AND tb_coddibe=1"
 
-            Dim dtR As DataTable = OpenRecordset(sSQL)
-            dt = dtR
+            dt = OpenRecordset(sSQL)
         Catch Err As Exception
             GestErr(Err, Me, sSQL)
         End Try
@@ -89,7 +88,7 @@ Public Class CLD15RACC
             Dim strDocum As String
             ' The reference is the invoice number, plus "/" and the letter series when one is set.
             ' 123 with "A" gives "123/A", and 123 with an empty series gives "123".
-            strDocum = CStr(NTSCInt(rw("tm_numfat"))).ToString & NTSCStr(IIf(NTSCStr(rw("tm_alffat")) = "", "", "/" & NTSCStr(rw("tm_alffat"))))
+            strDocum = CStr(NTSCInt(rw("tm_numfat"))) & NTSCStr(IIf(NTSCStr(rw("tm_alffat")) = "", "", "/" & NTSCStr(rw("tm_alffat"))))
             sSQL = "INSERT INTO TABHHACCISA (codditt,tb_datareg,tb_numdaa,tb_nrifer,tb_drifer,tb_destin,tb_stato,tb_hlitri,tb_aliquota,tb_movimento,tb_liberato,tb_prova,tb_stampato,tb_progr) "
             sSQL = sSQL & " VALUES (" & CStrSQL(strDitta) & ", "
             If bLiberazione Then
@@ -181,7 +180,7 @@ Public Class CLD15RACC
             For Each rowH As DataRow In dtMovH.Rows
                 lProgMio = lProgMio + 1
                 strUpd = "UPDATE TABHHACCISA SET tb_progr = " & lProgMio.ToString
-                strUpd = strUpd & " WHERE codditt = " & CStrSQL(strDitta) & " AND tb_progr = " & CStr(NTSCInt(rowH("tb_progr"))).ToString
+                strUpd = strUpd & " WHERE codditt = " & CStrSQL(strDitta) & " AND tb_progr = " & CStr(NTSCInt(rowH("tb_progr")))
                 nRecord = Execute(strUpd)
             Next
 
@@ -200,8 +199,7 @@ Public Class CLD15RACC
             ' flagged by AggiornaProgressivi.
             sSQL = sSQL & "WHERE codditt = " & CStrSQL(strDitta) & " AND (tm_tipork='B' OR tm_tipork='A') and tm_hhstaracc='N' and tm_hhdaa<>'' and testmag.tm_datdoc BETWEEN " & CDataSQL(DataInizio) & " AND " & CDataSQL(DataFine) & " ORDER BY tm_anno, tm_serie, tm_datdoc, tm_numdoc"
 
-            Dim dtR As DataTable = OpenRecordset(sSQL)
-            dt = dtR
+            dt = OpenRecordset(sSQL)
         Catch Err As Exception
             GestErr(Err, Me, sSQL)
         End Try
@@ -219,8 +217,7 @@ Public Class CLD15RACC
             ' join also returns the TABHHLC columns, tb_data among them.
             sSQL = sSQL & "WHERE TESTMAG.codditt = " & CStrSQL(strDitta) & " AND (tm_tipork='B' OR tm_tipork='A') AND tm_hhdaa<>'' AND TABHHLC.tb_data BETWEEN " & CDataSQL(DataInizio) & " AND " & CDataSQL(DataFine) & " ORDER BY tm_anno, tm_serie, tm_datdoc, tm_numdoc"
 
-            Dim dtR As DataTable = OpenRecordset(sSQL)
-            dt = dtR
+            dt = OpenRecordset(sSQL)
         Catch Err As Exception
             GestErr(Err, Me, sSQL)
         End Try
@@ -236,8 +233,7 @@ Public Class CLD15RACC
             ' Lines with article code 'D' or 'M' are left out.
             sSQL = sSQL & "WHERE codditt = " & CStrSQL(strDitta) & " AND mm_codart<>'D' and mm_codart<>'M' and mm_numdoc=" & Numero.ToString & " AND mm_serie=" & CStrSQL(Serie) & " AND mm_anno = " & Anno.ToString & " AND mm_tipork=" & CStrSQL(Tipork)
 
-            Dim dtR As DataTable = OpenRecordset(sSQL)
-            dt = dtR
+            dt = OpenRecordset(sSQL)
         Catch Err As Exception
             GestErr(Err, Me, sSQL)
         End Try
@@ -251,8 +247,7 @@ Public Class CLD15RACC
             sSQL = "SELECT * FROM TABHHAL "
             sSQL = sSQL & "WHERE codditt = " & CStrSQL(strDitta)
 
-            Dim dtR As DataTable = OpenRecordset(sSQL)
-            dt = dtR
+            dt = OpenRecordset(sSQL)
         Catch Err As Exception
             GestErr(Err, Me, sSQL)
         End Try

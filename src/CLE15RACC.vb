@@ -346,8 +346,6 @@ Public Class CLE15RACC
 
     Public Overridable Function RecordSalva(ByVal nRow As Integer, ByVal bDelete As Boolean, Optional ByRef dtrDeleted As DataRow = Nothing) As Boolean
 
-        Dim dtrOld As DataRow = Nothing
-        Dim dtt As DataTable = Nothing
         Dim nOperation As Integer
 
         Try
@@ -434,8 +432,6 @@ Public Class CLE15RACC
 
     Public Overridable Function RecordRipristina(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
 
-        Dim dtrOld As DataRow = Nothing
-        Dim rows As DataRow() = Nothing
         Try
             ' nRow indexes the rows returned by the filter, not the table. Any failure, including
             ' an index out of range, returns False without calling GestErr.
@@ -449,8 +445,6 @@ Public Class CLE15RACC
 
     Public Overridable Function RecordSalvaGAR(ByVal nRow As Integer, ByVal bDelete As Boolean, Optional ByRef dtrDeleted As DataRow = Nothing) As Boolean
 
-        Dim dtrOld As DataRow = Nothing
-        Dim dtt As DataTable = Nothing
         Dim nOperation As Integer
 
         Try
@@ -528,8 +522,6 @@ Public Class CLE15RACC
 
     Public Overridable Function RecordRipristinaGAR(ByVal nRow As Integer, ByVal strFilter As String) As Boolean
 
-        Dim dtrOld As DataRow = Nothing
-        Dim rows As DataRow() = Nothing
         Try
             ' nRow indexes the rows returned by the filter, not the table. Any failure returns
             ' False without calling GestErr.
@@ -623,7 +615,6 @@ Public Class CLE15RACC
     ''' </summary>
     Public Overridable Function CreazioneMovimenti(ByVal DataInizo As DateTime, ByVal DataFine As DateTime, ByVal Definitiva As Boolean) As Boolean
 
-        Dim funzione As Boolean = True ' è contenitore delle response
         Dim appo, appo1 As Integer
         Dim Alcool As Decimal
         Dim Stato, SiglaStato, CodCaus As String
@@ -1173,7 +1164,6 @@ Public Class CLE15RACC
 
         Dim strOut As String = ""
         Dim nOrigine As Integer = 0
-        Dim dttApp As New DataTable
         Try
 
             ' Codes are stored in upper case and without trailing spaces.
@@ -1247,11 +1237,7 @@ Public Class CLE15RACC
 
     Public Overridable Function BeforeColUpdateCodart_TrovaArticolo(ByRef strIn As String, ByRef nOrigine As Integer) As Boolean
 
-        Dim strScelta As String = ""
         Dim strOrig As String = ""
-        Dim strSCP As String = ""
-        Dim nConta As Integer = 0
-        Dim strDescEst As String = ""
 
         Try
 
@@ -1503,8 +1489,6 @@ Public Class CLE15RACC
 
     Public Overridable Sub MOVOnAddNewRow(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
 
-        Dim dtrAnagra As DataRow() = Nothing
-        Dim strSql As String = ""
 
         Try
             bInOnAddNewRow = True
@@ -1634,8 +1618,6 @@ Public Class CLE15RACC
 
     Public Overridable Sub GAROnAddNewRow(ByVal sender As Object, ByVal e As DataColumnChangeEventArgs)
 
-        Dim dtrAnagra As DataRow() = Nothing
-        Dim strSql As String = ""
 
         Try
             bInOnAddNewRow = True

@@ -79,7 +79,6 @@ Partial Public Class FRM15RACC
 #End Region
 #Region "Toolbar e Menu"
     Public Overridable Sub tlbZoom_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbZoom.ItemClick
-        Dim cle As New CLE__CLDP
         Try
             Call NTSCallStandardZoom()
         Catch ex As Exception
@@ -191,8 +190,7 @@ Partial Public Class FRM15RACC
         End Try
     End Sub
     Public Overridable Sub tlbNoRinumera_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbNoRinumera.ItemClick
-        ' The menu item must be a BarCheckItem at run time; the cast throws otherwise.
-        oCle.NoRinumeraRighe = CType(tlbNoRinumera, BarCheckItem).Checked
+        oCle.NoRinumeraRighe = tlbNoRinumera.Checked
     End Sub
     Public Overridable Sub tlbRiordinarighe_ItemClick(sender As Object, e As DevExpress.XtraBars.ItemClickEventArgs) Handles tlbRiordinarighe.ItemClick
         Dim oTb As New DataTable
@@ -304,12 +302,12 @@ Partial Public Class FRM15RACC
         Dim bEliminaDefinitivo As Boolean = False
         ' Index 1 is the final run; index 0 is a trial send; higher indexes only save the
         ' movements without sending.
-        If CType(cbTipoElaborazione, DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex = 1 Then bEliminaDefinitivo = True
+        If cbTipoElaborazione.SelectedIndex = 1 Then bEliminaDefinitivo = True
 
         If oCle.SalvaMovimenti(CLN__STD.NTSCDate(edDataInizio.Text), CLN__STD.NTSCDate(edDataFine.Text)) = False Then Exit Sub
 
         ' The customs file is sent only for indexes 0 and 1, as PROVA or REALE by the flag above.
-        If CType(cbTipoElaborazione, DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex < 2 Then
+        If cbTipoElaborazione.SelectedIndex < 2 Then
             If InvioEAD(bEliminaDefinitivo) = False Then Exit Sub
         End If
 
@@ -325,7 +323,7 @@ Partial Public Class FRM15RACC
         Dim sFrmRpt As String
         Dim nJx As Integer
         Dim bEliminaDefinitivo As Boolean = False
-        If CType(cbTipoElaborazione, DevExpress.XtraEditors.ComboBoxEdit).SelectedIndex = 1 Then bEliminaDefinitivo = True
+        If cbTipoElaborazione.SelectedIndex = 1 Then bEliminaDefinitivo = True
         ' The save runs outside the Try, so a failure there reaches the toolbar handler and the
         ' Finally reset below does not run.
         If oCle.SalvaMovimenti(CLN__STD.NTSCDate(edDataInizio.Text), CLN__STD.NTSCDate(edDataFine.Text)) = False Then Exit Sub
