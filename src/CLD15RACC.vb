@@ -291,7 +291,7 @@ Public Class CLD15RACC
     ''' exactly once.
     ''' </summary>
     Public Overridable Function CercaAliquota(strDitta As String, strStato As String, strCodart As String, strDatadoc As Date, ByRef dLitri As Decimal, ByRef strDes As String) As Decimal
-        Dim i As Decimal
+        Dim dGrado As Decimal
         Dim dAliquota As Decimal
         Dim strSQL As String
         Dim rstDaBack As DataTable
@@ -315,7 +315,7 @@ Public Class CLD15RACC
             If Not rstDaBack Is Nothing AndAlso rstDaBack.Rows.Count = 1 Then
 
                 dLitri = NTSCDec(rstDaBack.Rows(0).Item("ar_hhconver"))
-                i = NTSCDec(rstDaBack.Rows(0).Item("ar_hhgradalc"))
+                dGrado = NTSCDec(rstDaBack.Rows(0).Item("ar_hhgradalc"))
 
                 ' Calcolo aliquota
                 Select Case NTSCStr(rstDaBack.Rows(0).Item("ar_hhcpa"))
@@ -330,37 +330,37 @@ Public Class CLD15RACC
                     Case "W200"
                         'Vitivinicoli -----------------------------------------------------------------------------
 
-                        If i <= 8.5 And NTSCDec(rw(0).Item("tb_alvt1")) > 0 Then
+                        If dGrado <= 8.5 And NTSCDec(rw(0).Item("tb_alvt1")) > 0 Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt1"))
-                        ElseIf i >= 1.2 And i <= 6 And NTSCDec(rw(0).Item("tb_alvt2")) > 0 And (NTSCDec(rw(0).Item("tb_alvt2")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado >= 1.2 And dGrado <= 6 And NTSCDec(rw(0).Item("tb_alvt2")) > 0 And (NTSCDec(rw(0).Item("tb_alvt2")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt2"))
-                        ElseIf i >= 1.2 And i <= 2.8 And NTSCDec(rw(0).Item("tb_alvt3")) > 0 And (NTSCDec(rw(0).Item("tb_alvt3")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado >= 1.2 And dGrado <= 2.8 And NTSCDec(rw(0).Item("tb_alvt3")) > 0 And (NTSCDec(rw(0).Item("tb_alvt3")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt3"))
-                        ElseIf i > 2.8 And i <= 5.5 And NTSCDec(rw(0).Item("tb_alvt4")) > 0 And (NTSCDec(rw(0).Item("tb_alvt4")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 2.8 And dGrado <= 5.5 And NTSCDec(rw(0).Item("tb_alvt4")) > 0 And (NTSCDec(rw(0).Item("tb_alvt4")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt4"))
-                        ElseIf i > 5.5 And i <= 8 And NTSCDec(rw(0).Item("tb_alvt5")) > 0 And (NTSCDec(rw(0).Item("tb_alvt5")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 5.5 And dGrado <= 8 And NTSCDec(rw(0).Item("tb_alvt5")) > 0 And (NTSCDec(rw(0).Item("tb_alvt5")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt5"))
-                        ElseIf i <= 6 And NTSCDec(rw(0).Item("tb_alvt6")) > 0 And (NTSCDec(rw(0).Item("tb_alvt6")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado <= 6 And NTSCDec(rw(0).Item("tb_alvt6")) > 0 And (NTSCDec(rw(0).Item("tb_alvt6")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt6"))
-                        ElseIf i <= 5.5 And NTSCDec(rw(0).Item("tb_alvt7")) > 0 And (NTSCDec(rw(0).Item("tb_alvt7")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado <= 5.5 And NTSCDec(rw(0).Item("tb_alvt7")) > 0 And (NTSCDec(rw(0).Item("tb_alvt7")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt7"))
-                        ElseIf i >= 1.2 And i <= 4 And NTSCDec(rw(0).Item("tb_alvt8")) > 0 And (NTSCDec(rw(0).Item("tb_alvt8")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado >= 1.2 And dGrado <= 4 And NTSCDec(rw(0).Item("tb_alvt8")) > 0 And (NTSCDec(rw(0).Item("tb_alvt8")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt8"))
-                        ElseIf i > 4 And i <= 5.5 And NTSCDec(rw(0).Item("tb_alvt9")) > 0 And (NTSCDec(rw(0).Item("tb_alvt9")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 4 And dGrado <= 5.5 And NTSCDec(rw(0).Item("tb_alvt9")) > 0 And (NTSCDec(rw(0).Item("tb_alvt9")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt9"))
-                        ElseIf i > 5.5 And i <= 8.5 And NTSCDec(rw(0).Item("tb_alvt10")) > 0 And (NTSCDec(rw(0).Item("tb_alvt10")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 5.5 And dGrado <= 8.5 And NTSCDec(rw(0).Item("tb_alvt10")) > 0 And (NTSCDec(rw(0).Item("tb_alvt10")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt10"))
-                        ElseIf i <= 2.25 And NTSCDec(rw(0).Item("tb_alvt11")) > 0 And (NTSCDec(rw(0).Item("tb_alvt11")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado <= 2.25 And NTSCDec(rw(0).Item("tb_alvt11")) > 0 And (NTSCDec(rw(0).Item("tb_alvt11")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt11"))
-                        ElseIf i > 2.25 And i <= 4.5 And NTSCDec(rw(0).Item("tb_alvt12")) > 0 And (NTSCDec(rw(0).Item("tb_alvt12")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 2.25 And dGrado <= 4.5 And NTSCDec(rw(0).Item("tb_alvt12")) > 0 And (NTSCDec(rw(0).Item("tb_alvt12")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt12"))
-                        ElseIf i > 4.5 And i <= 7 And NTSCDec(rw(0).Item("tb_alvt13")) > 0 And (NTSCDec(rw(0).Item("tb_alvt13")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 4.5 And dGrado <= 7 And NTSCDec(rw(0).Item("tb_alvt13")) > 0 And (NTSCDec(rw(0).Item("tb_alvt13")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt13"))
-                        ElseIf i > 7 And i <= 8.5 And NTSCDec(rw(0).Item("tb_alvt14")) > 0 And (NTSCDec(rw(0).Item("tb_alvt14")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 7 And dGrado <= 8.5 And NTSCDec(rw(0).Item("tb_alvt14")) > 0 And (NTSCDec(rw(0).Item("tb_alvt14")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt14"))
-                        ElseIf i > 6 And i <= 15 And NTSCDec(rw(0).Item("tb_alvt15")) > 0 And (NTSCDec(rw(0).Item("tb_alvt15")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 6 And dGrado <= 15 And NTSCDec(rw(0).Item("tb_alvt15")) > 0 And (NTSCDec(rw(0).Item("tb_alvt15")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt15"))
-                        ElseIf i > 15 And i <= 22 And NTSCDec(rw(0).Item("tb_alvt16")) > 0 And (NTSCDec(rw(0).Item("tb_alvt16")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 15 And dGrado <= 22 And NTSCDec(rw(0).Item("tb_alvt16")) > 0 And (NTSCDec(rw(0).Item("tb_alvt16")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt16"))
                         Else
                             dAliquota = NTSCDec(rw(0).Item("tb_alvt"))
@@ -377,37 +377,37 @@ Public Class CLD15RACC
                     Case "W300"
                         'Preparati vitivinicoli(verisegnature)-------------------------------------------------------------------
 
-                        If i <= 8.5 And NTSCDec(rw(0).Item("tb_alvs1")) > 0 Then
+                        If dGrado <= 8.5 And NTSCDec(rw(0).Item("tb_alvs1")) > 0 Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs1"))
-                        ElseIf i >= 1.2 And i <= 6 And NTSCDec(rw(0).Item("tb_alvs2")) > 0 And (NTSCDec(rw(0).Item("tb_alvs2")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado >= 1.2 And dGrado <= 6 And NTSCDec(rw(0).Item("tb_alvs2")) > 0 And (NTSCDec(rw(0).Item("tb_alvs2")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs2"))
-                        ElseIf i >= 1.2 And i <= 2.8 And NTSCDec(rw(0).Item("tb_alvs3")) > 0 And (NTSCDec(rw(0).Item("tb_alvs3")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado >= 1.2 And dGrado <= 2.8 And NTSCDec(rw(0).Item("tb_alvs3")) > 0 And (NTSCDec(rw(0).Item("tb_alvs3")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs3"))
-                        ElseIf i > 2.8 And i <= 5.5 And NTSCDec(rw(0).Item("tb_alvs4")) > 0 And (NTSCDec(rw(0).Item("tb_alvs4")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 2.8 And dGrado <= 5.5 And NTSCDec(rw(0).Item("tb_alvs4")) > 0 And (NTSCDec(rw(0).Item("tb_alvs4")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs4"))
-                        ElseIf i > 5.5 And i <= 8 And NTSCDec(rw(0).Item("tb_alvs5")) > 0 And (NTSCDec(rw(0).Item("tb_alvs5")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 5.5 And dGrado <= 8 And NTSCDec(rw(0).Item("tb_alvs5")) > 0 And (NTSCDec(rw(0).Item("tb_alvs5")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs5"))
-                        ElseIf i <= 6 And NTSCDec(rw(0).Item("tb_alvs6")) > 0 And (NTSCDec(rw(0).Item("tb_alvs6")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado <= 6 And NTSCDec(rw(0).Item("tb_alvs6")) > 0 And (NTSCDec(rw(0).Item("tb_alvs6")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs6"))
-                        ElseIf i <= 5.5 And NTSCDec(rw(0).Item("tb_alvs7")) > 0 And (NTSCDec(rw(0).Item("tb_alvs7")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado <= 5.5 And NTSCDec(rw(0).Item("tb_alvs7")) > 0 And (NTSCDec(rw(0).Item("tb_alvs7")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs7"))
-                        ElseIf i >= 1.2 And i <= 4 And NTSCDec(rw(0).Item("tb_alvs8")) > 0 And (NTSCDec(rw(0).Item("tb_alvs8")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado >= 1.2 And dGrado <= 4 And NTSCDec(rw(0).Item("tb_alvs8")) > 0 And (NTSCDec(rw(0).Item("tb_alvs8")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs8"))
-                        ElseIf i > 4 And i <= 5.5 And NTSCDec(rw(0).Item("tb_alvs9")) > 0 And (NTSCDec(rw(0).Item("tb_alvs9")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 4 And dGrado <= 5.5 And NTSCDec(rw(0).Item("tb_alvs9")) > 0 And (NTSCDec(rw(0).Item("tb_alvs9")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs9"))
-                        ElseIf i > 5.5 And i <= 8.5 And NTSCDec(rw(0).Item("tb_alvs10")) > 0 And (NTSCDec(rw(0).Item("tb_alvs10")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 5.5 And dGrado <= 8.5 And NTSCDec(rw(0).Item("tb_alvs10")) > 0 And (NTSCDec(rw(0).Item("tb_alvs10")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs10"))
-                        ElseIf i <= 2.25 And NTSCDec(rw(0).Item("tb_alvs11")) > 0 And (NTSCDec(rw(0).Item("tb_alvs11")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado <= 2.25 And NTSCDec(rw(0).Item("tb_alvs11")) > 0 And (NTSCDec(rw(0).Item("tb_alvs11")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs11"))
-                        ElseIf i > 2.25 And i <= 4.5 And NTSCDec(rw(0).Item("tb_alvs12")) > 0 And (NTSCDec(rw(0).Item("tb_alvs12")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 2.25 And dGrado <= 4.5 And NTSCDec(rw(0).Item("tb_alvs12")) > 0 And (NTSCDec(rw(0).Item("tb_alvs12")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs12"))
-                        ElseIf i > 4.5 And i <= 7 And NTSCDec(rw(0).Item("tb_alvs13")) > 0 And (NTSCDec(rw(0).Item("tb_alvs13")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 4.5 And dGrado <= 7 And NTSCDec(rw(0).Item("tb_alvs13")) > 0 And (NTSCDec(rw(0).Item("tb_alvs13")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs13"))
-                        ElseIf i > 7 And i <= 8.5 And NTSCDec(rw(0).Item("tb_alvs14")) > 0 And (NTSCDec(rw(0).Item("tb_alvs14")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 7 And dGrado <= 8.5 And NTSCDec(rw(0).Item("tb_alvs14")) > 0 And (NTSCDec(rw(0).Item("tb_alvs14")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs14"))
-                        ElseIf i > 6 And i <= 15 And NTSCDec(rw(0).Item("tb_alvs15")) > 0 And (NTSCDec(rw(0).Item("tb_alvs15")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 6 And dGrado <= 15 And NTSCDec(rw(0).Item("tb_alvs15")) > 0 And (NTSCDec(rw(0).Item("tb_alvs15")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs15"))
-                        ElseIf i > 15 And i <= 22 And NTSCDec(rw(0).Item("tb_alvs16")) > 0 And (NTSCDec(rw(0).Item("tb_alvs16")) < 999 Or dAliquota = 0) Then
+                        ElseIf dGrado > 15 And dGrado <= 22 And NTSCDec(rw(0).Item("tb_alvs16")) > 0 And (NTSCDec(rw(0).Item("tb_alvs16")) < 999 Or dAliquota = 0) Then
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs16"))
                         Else
                             dAliquota = NTSCDec(rw(0).Item("tb_alvs"))

@@ -618,7 +618,7 @@ Public Class CLE15RACC
         Dim appo, appo1 As Integer
         Dim Alcool As Decimal
         Dim Stato, SiglaStato, CodCaus As String
-        Dim App2, CoeRes As Decimal
+        Dim dAliquota, CoeRes As Decimal
         Dim nProgDa As Integer
         Dim nProgA As Integer
         Dim dAccisa As Decimal
@@ -661,13 +661,13 @@ Public Class CLE15RACC
                     appo = 0 ' rottura chiave su causale
                     For Each dtrc2 As DataRow In dttMov.Rows
                         Alcool = 0
-                        App2 = oCld.CercaAliquota(strDittaCorrente, Stato, NTSCStr(dtrc2("mm_codart")), NTSCDate(dtr("tm_datdoc")), Alcool, CodCaus)
+                        dAliquota = oCld.CercaAliquota(strDittaCorrente, Stato, NTSCStr(dtrc2("mm_codart")), NTSCDate(dtr("tm_datdoc")), Alcool, CodCaus)
                         ' -1 means no rate was found and the article line is skipped.
-                        If App2 <> -1 Then
+                        If dAliquota <> -1 Then
                             ' Example: Alcool 40 and quantity 150 give 40 * 150 / 100 = 60.
                             CoeRes = ((Alcool * NTSCDec(dtrc2.Item("mm_quant"))) / 100)
                             If CoeRes <> 0 Then
-                                Inserimento(App2, CoeRes) ' Aliquota è App2
+                                Inserimento(dAliquota, CoeRes)
                             End If
                         End If
                     Next
@@ -727,11 +727,11 @@ Public Class CLE15RACC
                     appo = 0
                     For Each dtrc2 As DataRow In dttMov.Rows
                         Alcool = 0
-                        App2 = oCld.CercaAliquota(strDittaCorrente, Stato, NTSCStr(dtrc2("mm_codart")), NTSCDate(dtr("tm_datdoc")), Alcool, CodCaus)
-                        If App2 <> -1 Then
+                        dAliquota = oCld.CercaAliquota(strDittaCorrente, Stato, NTSCStr(dtrc2("mm_codart")), NTSCDate(dtr("tm_datdoc")), Alcool, CodCaus)
+                        If dAliquota <> -1 Then
                             CoeRes = ((Alcool * NTSCDec(dtrc2.Item("mm_quant"))) / 100)
                             If CoeRes <> 0 Then
-                                Inserimento(App2, CoeRes) ' Aliquota è App2
+                                Inserimento(dAliquota, CoeRes)
                             End If
                         End If
                     Next
@@ -869,27 +869,27 @@ Public Class CLE15RACC
                     For Each linea As String In MessaggioRitorno.Split(vbNewLine)
                         PossibileAvviso = False
                         If linea.Contains("Progressivo record:") Then
-                            Dim dataTypeArray As String() = linea.Split(","c)
-                            If dataTypeArray.Length = 4 Then
+                            Dim campi As String() = linea.Split(","c)
+                            If campi.Length = 4 Then
                                 linea = linea & " -> "
                                 ' ": C" in the second part identifies a movement record. Anything
                                 ' else is treated as a guarantee record.
-                                If dataTypeArray(1).Contains(": C") Then
+                                If campi(1).Contains(": C") Then
                                     linea = linea & "Movimento: "
                                 Else
                                     linea = linea & "Garanzia: "
                                 End If
-                                If IsNumeric(dataTypeArray(0).Split(":"c)(1)) Then
+                                If IsNumeric(campi(0).Split(":"c)(1)) Then
                                     ' The record number shown is one less than the one received.
                                     ' Example: "Progressivo record: 5" is shown as 4.
-                                    linea = linea & CInt(dataTypeArray(0).Split(":"c)(1)) - 1 & " "
+                                    linea = linea & CInt(campi(0).Split(":"c)(1)) - 1 & " "
                                 End If
-                                If IsNumeric(dataTypeArray(2).Split(":"c)(1)) Then
+                                If IsNumeric(campi(2).Split(":"c)(1)) Then
                                     linea = linea & "Campo: "
-                                    If dataTypeArray(1).Contains(": C") Then
+                                    If campi(1).Contains(": C") Then
                                         ' The field numbers map to the movement layout. Numbers
                                         ' not listed add no description.
-                                        Select Case CInt(dataTypeArray(2).Split(":"c)(1))
+                                        Select Case CInt(campi(2).Split(":"c)(1))
                                             Case 1 : linea = linea & "Valore fisso ALCOAV"
                                             Case 2 : linea = linea & "Codice accisa del soggetto obbligato"
                                             Case 3 : linea = linea & "Data della movimentazione o del rientro della terza copia"
@@ -928,8 +928,8 @@ Public Class CLE15RACC
                                         End Select
                                     End If
                                     ' The field numbers map to the guarantee ("F") layout.
-                                    If dataTypeArray(1).Contains(": F") Then
-                                        Select Case CInt(dataTypeArray(2).Split(":"c)(1))
+                                    If campi(1).Contains(": F") Then
+                                        Select Case CInt(campi(2).Split(":"c)(1))
                                             Case 1 : linea = linea & "Valore fisso ALCOAV"
                                             Case 2 : linea = linea & "Codice accisa del soggetto obbligato"
                                             Case 3 : linea = linea & "Data della movimentazione o del rientro della terza copia"
@@ -947,9 +947,9 @@ Public Class CLE15RACC
                                     End If
                                     linea = linea & " "
                                 End If
-                                If IsNumeric(dataTypeArray(3).Split(":"c)(1)) Then
+                                If IsNumeric(campi(3).Split(":"c)(1)) Then
                                     linea = linea & "Errore: "
-                                    linea = linea & TraduceErrore(CInt(dataTypeArray(3).Split(":"c)(1)))
+                                    linea = linea & TraduceErrore(CInt(campi(3).Split(":"c)(1)))
                                 End If
                                 ' Only annotated lines are passed to LogWrite as possible
                                 ' warnings.
