@@ -1,4 +1,4 @@
-''' <summary>The entity's public calls (jobs 14 and 15) and the rules the jobs rest on.</summary>
+''' <summary>The entity's public calls (register entries, summary table) and the rules they rest on.</summary>
 Public Class EntitaTest
     Private Shared ReadOnly Inizio As New Date(2026, 11, 1)
     Private Shared ReadOnly Fine As New Date(2026, 11, 30)

@@ -1,4 +1,4 @@
-''' <summary>One test a job of the form (../shared/JOBS.md 1 to 13), through the form as the host opens it.</summary>
+''' <summary>One test for each of the form's commands, through the form as the host opens it.</summary>
 Public Class FormTest
     Private Shared ReadOnly Nov(1) As Date
 
